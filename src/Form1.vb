@@ -52,7 +52,7 @@ Public Class Form1
                 codeplug(channeladdress) = CByte(D And &HFF)
                 flags = &HC0
                 If Bin = "Group" Then flags = flags + 1
-                If Bin = "Private" Then flags = flags + 10
+                If Bin = "Private" Then flags = flags + 2
                 If Bin = "All Call" Then flags = flags + 3
                 If groupname = "Yes" Then flags = flags + &H20
                 codeplug(channeladdress + 3) = CByte(flags)
@@ -501,7 +501,7 @@ Public Class Form1
                 End If
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
-                MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MsgBox("Line " & ex.LineNumber & " is not valid and will be skipped.")
             End Try
         End While
         updaterowcount()
