@@ -16,13 +16,12 @@ Public Class Form1Tests
     ReadOnly form As New Form1
     ReadOnly grid As DataGridView
     ReadOnly folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-    ''' <summary>The caption of the last window answered.</summary>
-    Dim answered As String
-
     ReadOnly answers As New Queue(Of String())
     ReadOnly timer As New Timer With {.Interval = 100}
     ''' <summary>The window answered last, passed over until the next Answer call.</summary>
     Dim handled As Form
+    ''' <summary>The caption of the last window answered.</summary>
+    Dim answered As String
 
     Public Sub New()
         Directory.CreateDirectory(folder)
@@ -108,9 +107,9 @@ Public Class Form1Tests
     End Function
 
     Sub Open(data As Byte())
-        Dim file = Path.Combine(folder, "in.rdt")
-        System.IO.File.WriteAllBytes(file, data)
-        Click("OpenToolStripMenuItem", "Open", file)
+        Dim rdt = Path.Combine(folder, "in.rdt")
+        File.WriteAllBytes(rdt, data)
+        Click("OpenToolStripMenuItem", "Open", rdt)
     End Sub
 
     Function Names() As String()
@@ -166,31 +165,33 @@ Public Class Form1Tests
         Open(data)
         Dim saved = Path.Combine(folder, "out.rdt")
         Click("SaveAsToolStripMenuItem", "Save", saved)
-        Assert.Equal(data, System.IO.File.ReadAllBytes(saved))
+        Assert.Equal(data, File.ReadAllBytes(saved))
     End Sub
 
     <Fact>
-    Sub AnEditedCellReachesTheFileOnSave()
+    Sub EditingRenumbersAndReachesTheFileOnSave()
         Dim data = Build()
         Open(data)
-        grid.CurrentCell = grid.Item(1, 1)
+        ' A contact typed into the new-row placeholder gets its number when editing starts.
+        grid.CurrentCell = grid.Item(1, 4)
         grid.BeginEdit(True)
         grid.EditingControl.Text = "Zed"
         grid.EndEdit()
+        Assert.Equal(5, grid.RowCount - 1)
+        Assert.Equal(5, CInt(grid.Rows(4).Cells(0).Value))
         Dim saved = Path.Combine(folder, "out.rdt")
         Click("SaveAsToolStripMenuItem", "Save", saved)
         Dim slot(35) As Byte
-        Array.Copy(data, &H61A5 + 36, slot, 0, 36)
-        Array.Clear(slot, 4, 32)
+        slot(3) = &HC0
         Text.Encoding.Unicode.GetBytes("Zed").CopyTo(slot, 4)
-        Assert.Equal(slot, System.IO.File.ReadAllBytes(saved).Skip(&H61A5 + 36).Take(36))
+        Assert.Equal(slot, File.ReadAllBytes(saved).Skip(&H61A5 + 4 * 36).Take(36))
     End Sub
 
     <Fact>
     Sub AppendCsvAddsPrivateRowsAndSkipsAMalformedLine()
         Open(Build())
         Dim csv = Path.Combine(folder, "in.csv")
-        System.IO.File.WriteAllText(csv, "555,John,Smith" & vbLf & "7,""ba""d,x" & vbLf & "77,Jo,Ng" & vbLf)
+        File.WriteAllText(csv, "555,John,Smith" & vbLf & "7,""ba""d,x" & vbLf & "77,Jo,Ng" & vbLf)
         Answer("Open", csv)
         Answer("OK")
         Click("AppendCSVFileToolStripMenuItem")
@@ -205,7 +206,7 @@ Public Class Form1Tests
         Open(Build())
         Dim csv = Path.Combine(folder, "out.csv")
         Click("ExportToCSVFileToolStripMenuItem", "Save", csv)
-        Assert.Equal({"1234,Ann,Lee", "1193046,Bob,Ray Jr"}, System.IO.File.ReadAllLines(csv).Select(Function(l) l.Trim()))
+        Assert.Equal({"1234,Ann,Lee", "1193046,Bob,Ray Jr"}, File.ReadAllLines(csv).Select(Function(l) l.Trim()))
     End Sub
 
     <Fact>
