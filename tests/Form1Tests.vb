@@ -116,6 +116,11 @@ Public Class Form1Tests
         Return Enumerable.Range(0, grid.RowCount - 1).Select(Function(r) CStr(grid.Rows(r).Cells(1).Value)).ToArray()
     End Function
 
+    ''' <summary>The five cells of a grid row as text, without the space that Str puts before an ID.</summary>
+    Function Row(index As Integer) As String()
+        Return Enumerable.Range(0, 5).Select(Function(c) Trim(CStr(grid.Rows(index).Cells(c).Value))).ToArray()
+    End Function
+
     Sub Current(row As Integer)
         grid.CurrentCell = grid.Item(0, row)
     End Sub
@@ -143,9 +148,7 @@ Public Class Form1Tests
     Sub OpenListsNamedSlotsAndOffersTheOtherModel()
         Open(Build())
         Assert.Equal(4, grid.RowCount - 1)
-        Dim row = grid.Rows(2).Cells
-        Assert.Equal({"3", "Bob Ray Jr", "Private", "1193046", "Yes"},
-                     Enumerable.Range(0, 5).Select(Function(c) Trim(CStr(row(c).Value))))
+        Assert.Equal({"3", "Bob Ray Jr", "Private", "1193046", "Yes"}, Row(2))
         Assert.Equal({"Group", "All Call"}, {grid.Rows(1).Cells(2).Value, grid.Rows(3).Cells(2).Value})
         Assert.True(CType(Member("SaveAsToolStripMenuItem"), ToolStripMenuItem).Enabled)
         Assert.True(Available("ConvertToMD380ToolStripMenuItem"))
@@ -197,8 +200,7 @@ Public Class Form1Tests
         Click("AppendCSVFileToolStripMenuItem")
         Assert.Empty(answers)
         Assert.Equal({"Ann Lee", "Ops", "Bob Ray Jr", "All", "John Smith", "Jo Ng"}, Names())
-        Assert.Equal({"6", "Jo Ng", "Private", "77", "No"},
-                     Enumerable.Range(0, 5).Select(Function(c) Trim(CStr(grid.Rows(5).Cells(c).Value))))
+        Assert.Equal({"6", "Jo Ng", "Private", "77", "No"}, Row(5))
     End Sub
 
     <Fact>
