@@ -203,7 +203,7 @@ Partial Class Form1
         '
         'OpenFileDialog1
         '
-        Me.OpenFileDialog1.DefaultExt = "rdf"
+        Me.OpenFileDialog1.DefaultExt = "rdt"
         Me.OpenFileDialog1.FileName = "OpenFileDialog1"
         Me.OpenFileDialog1.Filter = "Codeplug Files|*.rdt"
         Me.OpenFileDialog1.Title = "Open Codeplug File"

@@ -11,9 +11,9 @@ Public Class Form1
     Dim copy(5) As Object
     ''' <summary>
     ''' updates(n, 1) is a codeplug address and updates(n, 2) is the byte to write there. Entries 1
-    ''' to 2000 are used, and address 0 marks an empty entry.
+    ''' to 18000 are used, and address 0 marks an empty entry.
     ''' </summary>
-    Dim updates(2000, 2) As Integer
+    Dim updates(18000, 2) As Integer
     Dim updatepointer As Integer
 
     ''' <summary>
@@ -57,8 +57,8 @@ Public Class Form1
                 If groupname = "Yes" Then flags = flags + &H20
                 codeplug(channeladdress + 3) = CByte(flags)
                 ' The name is 16 two-byte characters at offsets 4 to 35, low byte first with a
-                ' zero high byte. The rest is zero-filled.
-                For i = 0 To Len(Name) - 1
+                ' zero high byte. A longer name is cut to 16. The rest is zero-filled.
+                For i = 0 To Math.Min(Len(Name), 16) - 1
                     codeplug(channeladdress + 4 + (2 * i)) = CByte(Asc(Mid(Name, i + 1, 1)))
                     codeplug(channeladdress + 4 + (2 * i) + 1) = &H0
                 Next
@@ -110,11 +110,12 @@ Public Class Form1
             For i = addr + 4 To addr + 34 Step +2
                 If codeplug(i) > 0 Then Name = Name + Chr(codeplug(i))
             Next
-            ' RowCount already counts the new-row placeholder here, so the No value added is the
-            ' 1-based row number.
-            If Len(Name) > 0 Then DataGridView1.Rows.Add(DataGridView1.RowCount, Name, Bin, Str(D), groupname)
+            ' The No value added is the 1-based slot number. updaterowcount below turns it into the
+            ' row number, and references to a slot follow its contact when empty slots close up.
+            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, Bin, Str(D), groupname)
             addr = addr + &H24
         Loop Until addr > &HEE21
+        updaterowcount()
     End Sub
 
     Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.RowHeaderMouseClick
@@ -139,7 +140,7 @@ Public Class Form1
         ' All rewrites are queued against the unchanged codeplug and applied together afterwards.
         ' Applying them one at a time would chain them. For example, when rows 4 and 5 swap,
         ' references just moved from 5 to 4 would be caught again by the 4-to-5 pass.
-        For i = 1 To 2000
+        For i = 1 To 18000
             updates(i, 1) = 0
         Next
         updatepointer = 1
@@ -155,7 +156,7 @@ Public Class Form1
 
     Private Sub doupdates()
         Dim i As Object
-        For i = 1 To 2000
+        For i = 1 To 18000
             If updates(i, 1) > 0 Then
                 codeplug(updates(i, 1)) = CByte(updates(i, 2))
             End If
@@ -164,7 +165,8 @@ Public Class Form1
 
     ''' <summary>
     ''' For every reference to oldIndex, queues two byte writes that hold newIndex little-endian,
-    ''' high byte first. The queue holds 2000 byte writes, which is 1000 references per pass.
+    ''' high byte first. The queue holds 18000 byte writes, one pair for each of the 1000 channel and
+    ''' 8000 group-list references.
     ''' </summary>
     Private Sub updateindexes(ByVal oldIndex As Integer, ByVal newIndex As Integer)
         Dim ident As Integer
@@ -285,7 +287,7 @@ Public Class Form1
             oldind = DataGridView1.Rows.Item(CInt(row)).Cells(0).Value
             DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
 
-            For i = 1 To 2000
+            For i = 1 To 18000
                 updates(i, 1) = 0
             Next
             updatepointer = 1
@@ -318,7 +320,7 @@ Public Class Form1
                     oldind = DataGridView1.Rows.Item(CInt(row)).Cells(0).Value
                     DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
 
-                    For j = 1 To 2000
+                    For j = 1 To 18000
                         updates(j, 1) = 0
                     Next
                     updatepointer = 1
@@ -391,8 +393,8 @@ Public Class Form1
     Private Sub Copyrow()
         Dim copyrowloc As Object = DataGridView1.CurrentRow.Index
         Dim i
-        ' The No cell is copied too. Pasting brings that old number into the target row, and
-        ' updaterowcount then remaps references to it.
+        ' The No cell is copied too, for Cut. Pasting leaves the target row's number, so no
+        ' references move to the pasted row.
         For i = 0 To 4
             copy(i) = DataGridView1.Rows.Item(CInt(copyrowloc)).Cells.Item(i).value
         Next
@@ -411,7 +413,7 @@ Public Class Form1
     Private Sub Overwrite()
         Dim overwriterowloc As Object = DataGridView1.CurrentRow.Index
         Dim i
-        For i = 0 To 4
+        For i = 1 To 4
             DataGridView1.Rows.Item(CInt(overwriterowloc)).Cells.Item(i).value = copy(i)
         Next
         updaterowcount()
@@ -428,7 +430,7 @@ Public Class Form1
         DataGridView1.Rows.Insert(pasterowloc, 1)
         ' Renumbers the rows pushed down by the insert before the copied values are written.
         updaterowcount()
-        For i = 0 To 4
+        For i = 1 To 4
             DataGridView1.Rows.Item(CInt(pasterowloc)).Cells.Item(i).value = copy(i)
         Next
         updaterowcount()
@@ -454,7 +456,7 @@ Public Class Form1
             PasteAboveToolStripMenuItem1.Enabled = True
 
             DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
-            For i = 1 To 2000
+            For i = 1 To 18000
                 updates(i, 1) = 0
             Next
             updatepointer = 1
@@ -494,7 +496,7 @@ Public Class Form1
                 ContactNumber = CInt(Val(parts(0)))
                 ' Each line is expected to hold number, first name and last name. For example,
                 ' "1234,John,Smith" becomes the Private contact 1234 named "John Smith". A
-                ' malformed line is reported and skipped.
+                ' malformed line, or one with fewer fields, is reported and skipped.
                 Name = parts(1) & " " & parts(2)
                 If DataGridView1.RowCount < 1000 + 1 Then
                     DataGridView1.Rows.Add(DataGridView1.RowCount, Name, "Private", Str(ContactNumber), "No")
@@ -502,8 +504,11 @@ Public Class Form1
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.LineNumber & " is not valid and will be skipped.")
+            Catch ex As IndexOutOfRangeException
+                MsgBox("Line " & Join(parts, ",") & " is not valid and will be skipped.")
             End Try
         End While
+        reader.Close()
         updaterowcount()
         Exit Sub
     End Sub

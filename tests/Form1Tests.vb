@@ -160,6 +160,11 @@ Public Class Form1Tests
         Open(md380)
         Assert.False(Available("ConvertToMD380ToolStripMenuItem"))
         Assert.True(Available("ConvertToCS700ToolStripMenuItem"))
+        ' An empty first slot closes up: rows are numbered from 1, and references follow.
+        Array.Clear(md380, &H61A5 + 4, 32)
+        Open(md380)
+        Assert.Equal({"1", "Ops", "Group", "9", "Yes"}, Row(0))
+        Assert.Equal({1, 2, 2, 1, 2}, References())
     End Sub
 
     <Fact>
@@ -194,13 +199,25 @@ Public Class Form1Tests
     Sub AppendCsvAddsPrivateRowsAndSkipsAMalformedLine()
         Open(Build())
         Dim csv = Path.Combine(folder, "in.csv")
-        File.WriteAllText(csv, "555,John,Smith" & vbLf & "7,""ba""d,x" & vbLf & "77,Jo,Ng" & vbLf)
+        File.WriteAllText(csv, "555,John,Smith" & vbLf & "7,""ba""d,x" & vbLf & "8,Solo" & vbLf & "77,Jo,Ng" & vbLf)
         Answer("Open", csv)
+        Answer("OK")
         Answer("OK")
         Click("AppendCSVFileToolStripMenuItem")
         Assert.Empty(answers)
         Assert.Equal({"Ann Lee", "Ops", "Bob Ray Jr", "All", "John Smith", "Jo Ng"}, Names())
         Assert.Equal({"6", "Jo Ng", "Private", "77", "No"}, Row(5))
+        ' A long name in the last slot is cut to 16 characters on save, and group lists stay.
+        Dim data = Build()
+        For slot = 4 To 998
+            Array.Copy(data, &H61A5, data, &H61A5 + slot * 36, 36)
+        Next
+        Open(data)
+        File.WriteAllText(csv, "1,Abcdefghij,Klmnopqrst")
+        Click("AppendCSVFileToolStripMenuItem", "Open", csv)
+        Click("SaveAsToolStripMenuItem", "Save", Path.Combine(folder, "full.rdt"))
+        Assert.Equal("Abcdefghij Klmno", Text.Encoding.Unicode.GetString(Codeplug(), &H61A5 + 999 * 36 + 4, 32))
+        Assert.Equal(data.Skip(&HEE45).Take(96), Codeplug().Skip(&HEE45).Take(96))
     End Sub
 
     <Fact>
@@ -244,11 +261,14 @@ Public Class Form1Tests
         Current(0)
         Click("PasteAboveToolStripMenuItem1")
         Assert.Equal({"Ops", "Ann Lee", "Bob Ray Jr", "All"}, Names())
-        Current(3)
-        Click("CopyToolStripMenuItem1")
+        ' A pasted row takes no references from the row it came from.
+        Assert.Equal({0, 3, 2, 2, 3}, References())
         Current(2)
+        Click("CopyToolStripMenuItem1")
+        Current(3)
         Click("PasteOverToolStripMenuItem")
-        Assert.Equal({"Ops", "Ann Lee", "All", "All"}, Names())
+        Assert.Equal({"Ops", "Ann Lee", "Bob Ray Jr", "Bob Ray Jr"}, Names())
+        Assert.Equal({0, 3, 2, 2, 3}, References())
     End Sub
 
     <Fact>
@@ -259,6 +279,15 @@ Public Class Form1Tests
         Assert.Equal({"Ops", "Bob Ray Jr", "All"}, Names())
         Assert.Equal({1, 2, 3}, Enumerable.Range(0, 3).Select(Function(r) CInt(grid.Rows(r).Cells(0).Value)))
         Assert.Equal({1, 2, 2, 0, 2}, References())
+        ' Every entry of all 250 group lists holds Ops, so one pass rewrites 8000 references.
+        Dim data = Build()
+        For entry = 0 To 7999
+            data(&HEE45 + (entry \ 32) * &H60 + 32 + (entry Mod 32) * 2) = 2
+        Next
+        Open(data)
+        Current(0)
+        Click("DeleteToolStripMenuItem")
+        Assert.All(Enumerable.Range(0, 8000), Sub(entry) Assert.Equal(1, Codeplug()(&HEE45 + (entry \ 32) * &H60 + 32 + (entry Mod 32) * 2)))
     End Sub
 
     <Fact>
