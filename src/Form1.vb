@@ -140,7 +140,7 @@ Public Class Form1
         ' All rewrites are queued against the unchanged codeplug and applied together afterwards.
         ' Applying them one at a time would chain them. For example, when rows 4 and 5 swap,
         ' references just moved from 5 to 4 would be caught again by the 4-to-5 pass.
-        For i = 1 To 18000
+        For i = 1 To UBound(updates)
             updates(i, 1) = 0
         Next
         updatepointer = 1
@@ -156,7 +156,7 @@ Public Class Form1
 
     Private Sub doupdates()
         Dim i As Object
-        For i = 1 To 18000
+        For i = 1 To UBound(updates)
             If updates(i, 1) > 0 Then
                 codeplug(updates(i, 1)) = CByte(updates(i, 2))
             End If
@@ -287,7 +287,7 @@ Public Class Form1
             oldind = DataGridView1.Rows.Item(CInt(row)).Cells(0).Value
             DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
 
-            For i = 1 To 18000
+            For i = 1 To UBound(updates)
                 updates(i, 1) = 0
             Next
             updatepointer = 1
@@ -320,7 +320,7 @@ Public Class Form1
                     oldind = DataGridView1.Rows.Item(CInt(row)).Cells(0).Value
                     DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
 
-                    For j = 1 To 18000
+                    For j = 1 To UBound(updates)
                         updates(j, 1) = 0
                     Next
                     updatepointer = 1
@@ -456,7 +456,7 @@ Public Class Form1
             PasteAboveToolStripMenuItem1.Enabled = True
 
             DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
-            For i = 1 To 18000
+            For i = 1 To UBound(updates)
                 updates(i, 1) = 0
             Next
             updatepointer = 1
