@@ -31,12 +31,12 @@ Public Class Form1
         Bin = ""
         place = 0
         Dim channeladdress As Integer = contactstart
-        Dim groupname As String = ""
+        Dim tone As String = ""
         Do
             If place < DataGridView1.RowCount Then
                 D = CLng(Val(DataGridView1.Rows.Item(CInt(place)).Cells(3).Value))
                 Bin = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(2).Value)
-                groupname = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(4).Value)
+                tone = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(4).Value)
                 Name = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(1).Value)
             Else
                 Name = ""
@@ -54,7 +54,7 @@ Public Class Form1
                 If Bin = "Group" Then flags = flags + 1
                 If Bin = "Private" Then flags = flags + 2
                 If Bin = "All Call" Then flags = flags + 3
-                If groupname = "Yes" Then flags = flags + &H20
+                If tone = "Yes" Then flags = flags + &H20
                 codeplug(channeladdress + 3) = CByte(flags)
                 ' The name is 16 two-byte characters at offsets 4 to 35, low byte first with a
                 ' zero high byte. A longer name is cut to 16. The rest is zero-filled.
@@ -91,7 +91,7 @@ Public Class Form1
         Dim Bin As String
         Bin = ""
         Dim addr As Integer
-        Dim groupname As String = ""
+        Dim tone As String = ""
         Dim i As Object
         DataGridView1.Rows.Clear()
         addr = contactstart
@@ -105,14 +105,14 @@ Public Class Form1
             If ((flags And 3) = &H1) Then Bin = "Group"
             If ((flags And 3) = &H2) Then Bin = "Private"
             If ((flags And 3) = &H3) Then Bin = "All Call"
-            If flags And &H20 Then groupname = "Yes" Else groupname = "No"
+            If flags And &H20 Then tone = "Yes" Else tone = "No"
             Name = ""
             For i = addr + 4 To addr + 34 Step +2
                 If codeplug(i) > 0 Then Name = Name + Chr(codeplug(i))
             Next
             ' The No value added is the 1-based slot number. updaterowcount below turns it into the
             ' row number, and references to a slot follow its contact when empty slots close up.
-            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, Bin, Str(D), groupname)
+            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, Bin, Str(D), tone)
             addr = addr + &H24
         Loop Until addr > &HEE21
         updaterowcount()
