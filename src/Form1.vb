@@ -24,18 +24,18 @@ Public Class Form1
     Private Sub ReadGrid()
         Dim place As Object
         Dim D As Long = 0
-        Dim Bin As String
+        Dim calltype As String
         Dim flags As Object
         Dim Name As String = ""
         Dim i As Object
-        Bin = ""
+        calltype = ""
         place = 0
         Dim channeladdress As Integer = contactstart
         Dim tone As String = ""
         Do
             If place < DataGridView1.RowCount Then
                 D = CLng(Val(DataGridView1.Rows.Item(CInt(place)).Cells(3).Value))
-                Bin = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(2).Value)
+                calltype = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(2).Value)
                 tone = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(4).Value)
                 Name = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(1).Value)
             Else
@@ -51,9 +51,9 @@ Public Class Form1
                 codeplug(channeladdress + 1) = CByte(Int(D / 256) And &HFF)
                 codeplug(channeladdress) = CByte(D And &HFF)
                 flags = &HC0
-                If Bin = "Group" Then flags = flags + 1
-                If Bin = "Private" Then flags = flags + 2
-                If Bin = "All Call" Then flags = flags + 3
+                If calltype = "Group" Then flags = flags + 1
+                If calltype = "Private" Then flags = flags + 2
+                If calltype = "All Call" Then flags = flags + 3
                 If tone = "Yes" Then flags = flags + &H20
                 codeplug(channeladdress + 3) = CByte(flags)
                 ' The name is 16 two-byte characters at offsets 4 to 35, low byte first with a
@@ -88,8 +88,8 @@ Public Class Form1
         Dim D As Integer = 0
         Dim flags As Object
         Dim Name As String = ""
-        Dim Bin As String
-        Bin = ""
+        Dim calltype As String
+        calltype = ""
         Dim addr As Integer
         Dim tone As String = ""
         Dim i As Object
@@ -101,10 +101,10 @@ Public Class Form1
 
             ' The low two bits give the call type and bit &H20 gives the receive tone. The other
             ' flag bits are not read.
-            If ((flags) And 3) = &H0 Then Bin = ""
-            If ((flags And 3) = &H1) Then Bin = "Group"
-            If ((flags And 3) = &H2) Then Bin = "Private"
-            If ((flags And 3) = &H3) Then Bin = "All Call"
+            If ((flags) And 3) = &H0 Then calltype = ""
+            If ((flags And 3) = &H1) Then calltype = "Group"
+            If ((flags And 3) = &H2) Then calltype = "Private"
+            If ((flags And 3) = &H3) Then calltype = "All Call"
             If flags And &H20 Then tone = "Yes" Else tone = "No"
             Name = ""
             For i = addr + 4 To addr + 34 Step +2
@@ -112,7 +112,7 @@ Public Class Form1
             Next
             ' The No value added is the 1-based slot number. updaterowcount below turns it into the
             ' row number, and references to a slot follow its contact when empty slots close up.
-            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, Bin, Str(D), tone)
+            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, calltype, Str(D), tone)
             addr = addr + &H24
         Loop Until addr > &HEE21
         updaterowcount()
