@@ -30,7 +30,7 @@ Public Class Form1
         Dim i As Object
         calltype = ""
         place = 0
-        Dim channeladdress As Integer = contactstart
+        Dim addr As Integer = contactstart
         Dim tone As String = ""
         Do
             If place < DataGridView1.RowCount Then
@@ -47,38 +47,38 @@ Public Class Form1
             If Len(Name) > 0 Then
                 ' The ID is stored as 24 bits, little-endian. For example, 1193046 (&H123456)
                 ' becomes the bytes 56 34 12. Any higher bits are dropped.
-                codeplug(channeladdress + 2) = CByte(Int(D / 65536) And &HFF)
-                codeplug(channeladdress + 1) = CByte(Int(D / 256) And &HFF)
-                codeplug(channeladdress) = CByte(D And &HFF)
+                codeplug(addr + 2) = CByte(Int(D / 65536) And &HFF)
+                codeplug(addr + 1) = CByte(Int(D / 256) And &HFF)
+                codeplug(addr) = CByte(D And &HFF)
                 flags = &HC0
                 If calltype = "Group" Then flags = flags + 1
                 If calltype = "Private" Then flags = flags + 2
                 If calltype = "All Call" Then flags = flags + 3
                 If tone = "Yes" Then flags = flags + &H20
-                codeplug(channeladdress + 3) = CByte(flags)
+                codeplug(addr + 3) = CByte(flags)
                 ' The name is 16 two-byte characters at offsets 4 to 35, low byte first with a
                 ' zero high byte. A longer name is cut to 16. The rest is zero-filled.
                 For i = 0 To Math.Min(Len(Name), 16) - 1
-                    codeplug(channeladdress + 4 + (2 * i)) = CByte(Asc(Mid(Name, i + 1, 1)))
-                    codeplug(channeladdress + 4 + (2 * i) + 1) = &H0
+                    codeplug(addr + 4 + (2 * i)) = CByte(Asc(Mid(Name, i + 1, 1)))
+                    codeplug(addr + 4 + (2 * i) + 1) = &H0
                 Next
                 For i = (Len(Name) * 2) + 4 To 35
-                    codeplug(channeladdress + i) = &H0
+                    codeplug(addr + i) = &H0
                 Next
             Else
-                codeplug(channeladdress) = &HFF
-                codeplug(channeladdress + 1) = &HFF
-                codeplug(channeladdress + 2) = &HFF
-                codeplug(channeladdress + 3) = &HC0
+                codeplug(addr) = &HFF
+                codeplug(addr + 1) = &HFF
+                codeplug(addr + 2) = &HFF
+                codeplug(addr + 3) = &HC0
                 For i = 4 To 35
-                    codeplug(channeladdress + i) = &H0
+                    codeplug(addr + i) = &H0
                 Next
             End If
 
             place = place + 1
-            channeladdress = channeladdress + &H24
+            addr = addr + &H24
 
-        Loop Until channeladdress > &HEE21
+        Loop Until addr > &HEE21
     End Sub
 
     ''' <summary>
