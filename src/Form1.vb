@@ -23,7 +23,7 @@ Public Class Form1
     ''' </summary>
     Private Sub ReadGrid()
         Dim place As Object
-        Dim D As Long = 0
+        Dim ContactNumber As Long = 0
         Dim calltype As String
         Dim flags As Object
         Dim Name As String = ""
@@ -34,7 +34,7 @@ Public Class Form1
         Dim tone As String = ""
         Do
             If place < DataGridView1.RowCount Then
-                D = CLng(Val(DataGridView1.Rows.Item(CInt(place)).Cells(3).Value))
+                ContactNumber = CLng(Val(DataGridView1.Rows.Item(CInt(place)).Cells(3).Value))
                 calltype = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(2).Value)
                 tone = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(4).Value)
                 Name = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(1).Value)
@@ -47,9 +47,9 @@ Public Class Form1
             If Len(Name) > 0 Then
                 ' The ID is stored as 24 bits, little-endian. For example, 1193046 (&H123456)
                 ' becomes the bytes 56 34 12. Any higher bits are dropped.
-                codeplug(addr + 2) = CByte(Int(D / 65536) And &HFF)
-                codeplug(addr + 1) = CByte(Int(D / 256) And &HFF)
-                codeplug(addr) = CByte(D And &HFF)
+                codeplug(addr + 2) = CByte(Int(ContactNumber / 65536) And &HFF)
+                codeplug(addr + 1) = CByte(Int(ContactNumber / 256) And &HFF)
+                codeplug(addr) = CByte(ContactNumber And &HFF)
                 flags = &HC0
                 If calltype = "Group" Then flags = flags + 1
                 If calltype = "Private" Then flags = flags + 2
@@ -85,7 +85,7 @@ Public Class Form1
     ''' Only slots with a non-empty name get a row, so empty slots produce nothing in the grid.
     ''' </summary>
     Private Sub FillGrid()
-        Dim D As Integer = 0
+        Dim ContactNumber As Integer = 0
         Dim flags As Object
         Dim Name As String = ""
         Dim calltype As String
@@ -96,7 +96,7 @@ Public Class Form1
         DataGridView1.Rows.Clear()
         addr = contactstart
         Do
-            D = (codeplug(addr + 2) * &H10000) + (codeplug(addr + 1) * &H100) + codeplug(addr)
+            ContactNumber = (codeplug(addr + 2) * &H10000) + (codeplug(addr + 1) * &H100) + codeplug(addr)
             flags = codeplug(addr + 3)
 
             ' The low two bits give the call type and bit &H20 gives the receive tone. The other
@@ -112,7 +112,7 @@ Public Class Form1
             Next
             ' The No value added is the 1-based slot number. updaterowcount below turns it into the
             ' row number, and references to a slot follow its contact when empty slots close up.
-            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, calltype, Str(D), tone)
+            If Len(Name) > 0 Then DataGridView1.Rows.Add((addr - contactstart) \ &H24 + 1, Name, calltype, Str(ContactNumber), tone)
             addr = addr + &H24
         Loop Until addr > &HEE21
         updaterowcount()
