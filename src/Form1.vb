@@ -169,7 +169,7 @@ Public Class Form1
     ''' 8000 group-list references.
     ''' </summary>
     Private Sub updateindexes(ByVal oldIndex As Integer, ByVal newIndex As Integer)
-        Dim ident As Integer
+        Dim addr As Integer
         Dim contactno As Integer
 
         ' Index 0 is never searched for, so empty references and rows without a previous number
@@ -177,17 +177,17 @@ Public Class Form1
         If oldIndex > 0 Then
             ' update channels
 
-            For ident = channelstart To &H2E9E5 Step &H40
+            For addr = channelstart To &H2E9E5 Step &H40
                 ' Channels are 1000 records of 64 bytes from channelstart. Only those whose first
                 ' byte is &H62 are checked, and their contact number is the 16-bit little-endian
                 ' value at offsets 6 and 7.
-                If codeplug(ident) = &H62 Then
-                    contactno = codeplug(ident + 6) + (codeplug(ident + 7) * &H100)
+                If codeplug(addr) = &H62 Then
+                    contactno = codeplug(addr + 6) + (codeplug(addr + 7) * &H100)
                     If contactno = oldIndex Then
-                        updates(updatepointer, 1) = ident + 7
+                        updates(updatepointer, 1) = addr + 7
                         updates(updatepointer, 2) = CInt(Int(newIndex / 256))
                         updatepointer = updatepointer + 1
-                        updates(updatepointer, 1) = ident + 6
+                        updates(updatepointer, 1) = addr + 6
                         updates(updatepointer, 2) = (newIndex And &HFF)
                         updatepointer = updatepointer + 1
                     End If
@@ -195,14 +195,14 @@ Public Class Form1
             Next
             ' Group lists are 250 records of 96 bytes from groupstart. Each holds 32 two-byte
             ' little-endian contact numbers starting at offset 32.
-            For ident = groupstart To &H14BA5 Step &H60
+            For addr = groupstart To &H14BA5 Step &H60
                 For i = 0 To 31
-                    contactno = codeplug(ident + 32 + (i * 2)) + codeplug(ident + 33 + (i * 2)) * &H100
+                    contactno = codeplug(addr + 32 + (i * 2)) + codeplug(addr + 33 + (i * 2)) * &H100
                     If contactno = oldIndex Then
-                        updates(updatepointer, 1) = ident + 33 + (i * 2)
+                        updates(updatepointer, 1) = addr + 33 + (i * 2)
                         updates(updatepointer, 2) = CInt(Int(newIndex / 256))
                         updatepointer = updatepointer + 1
-                        updates(updatepointer, 1) = ident + 32 + (i * 2)
+                        updates(updatepointer, 1) = addr + 32 + (i * 2)
                         updates(updatepointer, 2) = (newIndex And &HFF)
                         updatepointer = updatepointer + 1
                     End If
