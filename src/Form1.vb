@@ -145,11 +145,11 @@ Public Class Form1
         Next
         updatepointer = 1
         For i = 0 To index
-            Dim p As Object = DataGridView1.Rows.Item(CInt(i)).Cells(0).Value
-            Dim index1 As Object = i + 1
+            Dim oldIndex As Object = DataGridView1.Rows.Item(CInt(i)).Cells(0).Value
+            Dim newIndex As Object = i + 1
 
-            DataGridView1.Rows.Item(CInt(i)).Cells(0).Value = index1
-            If p <> index1 Then updateindexes(CInt(p), CInt(index1))
+            DataGridView1.Rows.Item(CInt(i)).Cells(0).Value = newIndex
+            If oldIndex <> newIndex Then updateindexes(CInt(oldIndex), CInt(newIndex))
         Next
         doupdates()
     End Sub
