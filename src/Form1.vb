@@ -34,10 +34,10 @@ Public Class Form1
         Dim tone As String = ""
         Do
             If place < DataGridView1.RowCount Then
-                ContactNumber = CLng(Val(DataGridView1.Rows.Item(CInt(place)).Cells(3).Value))
-                calltype = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(2).Value)
-                tone = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(4).Value)
-                Name = CStr(DataGridView1.Rows.Item(CInt(place)).Cells(1).Value)
+                ContactNumber = Val(DataGridView1.Rows.Item(place).Cells(3).Value)
+                calltype = DataGridView1.Rows.Item(place).Cells(2).Value
+                tone = DataGridView1.Rows.Item(place).Cells(4).Value
+                Name = DataGridView1.Rows.Item(place).Cells(1).Value
             Else
                 Name = ""
             End If
@@ -145,11 +145,11 @@ Public Class Form1
         Next
         updatepointer = 1
         For i = 0 To index
-            Dim oldIndex As Object = DataGridView1.Rows.Item(CInt(i)).Cells(0).Value
+            Dim oldIndex As Object = DataGridView1.Rows.Item(i).Cells(0).Value
             Dim newIndex As Object = i + 1
 
-            DataGridView1.Rows.Item(CInt(i)).Cells(0).Value = newIndex
-            If oldIndex <> newIndex Then updateindexes(CInt(oldIndex), CInt(newIndex))
+            DataGridView1.Rows.Item(i).Cells(0).Value = newIndex
+            If oldIndex <> newIndex Then updateindexes(oldIndex, newIndex)
         Next
         doupdates()
     End Sub
